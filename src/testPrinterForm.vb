@@ -325,6 +325,7 @@ Public Class testPrinterForm
     End Sub
 
     Private Sub fixProbCtxHelp_Click(sender As System.Object, e As System.EventArgs) Handles fixProbCtxHelp.Click
+        Me.TopMost = False
         Process.Start("http://vendor.example/productsupport/PqcSpoolerFailsHelp.php")
     End Sub
 End Class
