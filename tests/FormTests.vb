@@ -58,7 +58,8 @@ Public Class FormTests
     End Function
 
     Private Shared Function ListedNames(ByVal form As Form) As String()
-        Return Find(Of ComboBox)(form, "PrinterCB").Items.Cast(Of Object)().Select(Function(item) item.ToString()).ToArray()
+        Dim list As ComboBox = Find(Of ComboBox)(form, "PrinterCB")
+        Return list.Items.Cast(Of Object)().Select(Function(item) list.GetItemText(item)).ToArray()
     End Function
 
     Private Shared Function SpoolJobs(ByVal machine As String) As String()
