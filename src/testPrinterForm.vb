@@ -164,9 +164,13 @@ Public Class testPrinterForm
         Dim objWmi As Object = GetObject("winmgmts://" & Environment.MachineName)
         Dim instances As Object = objWmi.InstancesOf("win32_Printer")
         Try
-            ' With no printers at all, the method returns False and leaves the buttons as they
-            ' were.
+            ' With no printers at all, the method says so, turns the test buttons off and returns
+            ' False.
             If instances.Count < 1 Then
+                PrinterCB.Items.Add("No installed printers detected.")
+                PrinterCB.SelectedIndex = 0
+                testAll.Enabled = False
+                sndTestPage.Enabled = False
                 Return False
             Else
                 Dim item As Object
@@ -210,6 +214,10 @@ Public Class testPrinterForm
                     ' text or value.
                     PrinterCB.DisplayMember = "Display"
                     PrinterCB.ValueMember = "Value"
+                    ' The test buttons are turned on again, as a rebuild after Fix It may follow a
+                    ' list that had none.
+                    sndTestPage.Enabled = True
+                    testAll.Enabled = True
                     ' With a single printer, Test All would only repeat Send Test Page.
                     If aListPrinters.Count = 1 Then
                         testAll.Enabled = False

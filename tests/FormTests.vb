@@ -172,24 +172,28 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub AStoppedSpoolerLeavesOnlyFixItWhichStartsItAndListsThePrinters()
-        Using form = OpenForm(MakeMachine("Stopped", "Office Laser" & vbTab & "USB001" & vbTab & "default"))
+    Public Sub AStoppedSpoolerLeavesOnlyFixItWhichStartsItAndListsThePrintersForTesting()
+        Using form = OpenForm(MakeMachine("Stopped", "Office Laser" & vbTab & "USB001" & vbTab & "default", "Warehouse" & vbTab & "WSD-7f3a"))
             Assert.Equal({"Print Spooler Service Stopped. Click Fix it!"}, ListedNames(form))
             Assert.False(Find(Of Button)(form, "sndTestPage").Enabled)
             Assert.False(Find(Of Button)(form, "testAll").Enabled)
             Assert.True(Find(Of Button)(form, "FixIt").Enabled)
             Find(Of Button)(form, "FixIt").PerformClick()
-            Assert.Equal({"Office Laser - Default"}, ListedNames(form))
+            Assert.Equal({"Office Laser - Default", "Warehouse"}, ListedNames(form))
+            Assert.True(Find(Of Button)(form, "sndTestPage").Enabled)
+            Assert.True(Find(Of Button)(form, "testAll").Enabled)
         End Using
     End Sub
 
     <Fact>
-    Public Sub WithOnlyTheXpsWriterNoPrinterIsListedAndTheTestButtonsAreOff()
-        Using form = OpenForm(MakeMachine("Running", "Microsoft XPS Document Writer" & vbTab & "XPSPort:"))
-            Assert.Equal({"No installed printers detected."}, ListedNames(form))
-            Assert.False(Find(Of Button)(form, "sndTestPage").Enabled)
-            Assert.False(Find(Of Button)(form, "testAll").Enabled)
-        End Using
+    Public Sub WithNoPrinterOrOnlyTheXpsWriterNoneIsListedAndTheTestButtonsAreOff()
+        For Each printers In {New String() {}, New String() {"Microsoft XPS Document Writer" & vbTab & "XPSPort:"}}
+            Using form = OpenForm(MakeMachine("Running", printers))
+                Assert.Equal({"No installed printers detected."}, ListedNames(form))
+                Assert.False(Find(Of Button)(form, "sndTestPage").Enabled)
+                Assert.False(Find(Of Button)(form, "testAll").Enabled)
+            End Using
+        Next
     End Sub
 
 End Class
