@@ -266,7 +266,7 @@ Public Class testPrinterForm
             item.Value.PrintTestPage()
             i = i + 1
         Next
-        MessageBox.Show("Sent to " & CStr(i) & " printers")
+        MessageBox.Show("Sent to " & i & " printers")
     End Sub
 
     Private Sub lnkSupportForum_Click(sender As System.Object, e As System.EventArgs) Handles lnkSupportForum.Click
@@ -295,15 +295,10 @@ Public Class testPrinterForm
     End Sub
 
     Private Sub SetProgressForeColor(ByVal c As Color)
-        Dim red As Integer = Convert.ToInt32(c.R.ToString())
-        Dim green As Integer = Convert.ToInt32(c.G.ToString())
-        Dim blue As Integer = Convert.ToInt32(c.B.ToString())
-        Dim hProgress As Integer
         ' ToOle packs the colour as blue, green, red from the high byte down. For example, pure
         ' red (255, 0, 0) gives 255.
-        Dim rgbColor As Integer = Convert.ToInt32(ColorTranslator.ToOle(Color.FromArgb(red, green, blue)).ToString())
-        hProgress = CleanProgress.Handle.ToInt32()
-        SendMessage(CType(hProgress, IntPtr), 1033, 0, rgbColor)
+        Dim rgbColor As Integer = ColorTranslator.ToOle(Color.FromArgb(c.R, c.G, c.B))
+        SendMessage(CleanProgress.Handle, 1033, 0, rgbColor)
     End Sub
 
     Private Shared Sub ChangeProgBarColor(ByVal ProgressBar_Name As System.Windows.Forms.ProgressBar, ByVal ProgressBar_Color As ProgressBarColor)
@@ -314,13 +309,13 @@ Public Class testPrinterForm
         Dim appPath As String
         appPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.DesktopDirectory)
         ' Writes "Print Queue Cleaner.url" on the desktop and replaces any file of that name.
-        Using writer As New StreamWriter(Convert.ToString(appPath & Convert.ToString("\")) & sLinkFile & ".url")
+        Using writer As New StreamWriter(appPath & "\" & sLinkFile & ".url")
             Dim app As String = System.Reflection.Assembly.GetExecutingAssembly.Location
             writer.WriteLine("[InternetShortcut]")
-            writer.WriteLine(Convert.ToString("URL=file:///") & app)
+            writer.WriteLine("URL=file:///" & app)
             writer.WriteLine("IconIndex=0")
             Dim iconPath As String = app.Replace("\"c, "/"c)
-            writer.WriteLine(Convert.ToString("IconFile=") & iconPath)
+            writer.WriteLine("IconFile=" & iconPath)
             writer.Flush()
             ' The colour change confirms the file was written. An exception while writing skips
             ' it.
