@@ -19,7 +19,7 @@ Public Class testPrinterForm
     <Runtime.InteropServices.DllImport("user32.dll", CharSet:=Runtime.InteropServices.CharSet.Auto, SetLastError:=True)> Public Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     End Function
     Private Sub testPrinterForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim RetCode As Boolean = MakePrinterCB()
+        MakePrinterCB()
         Me.TopMost = True
     End Sub
     ''' <summary>
@@ -41,7 +41,6 @@ Public Class testPrinterForm
         Dim serv As Object
         Dim servSpoolStarted As Object
         Dim servSpoolRecheck As Object
-        Dim servSpoolDesc As Object
         Dim cIMDataFile As Object
         Dim imDataFile As Object
         Dim flagSpoolerStarted As Boolean
@@ -92,7 +91,6 @@ Public Class testPrinterForm
         flagSpoolerStarted = False
         For Each servSpoolStartedx In servSpoolStarted
             If servSpoolStartedx.Name = "Spooler" Then
-                servSpoolDesc = servSpoolStartedx.DisplayName
                 servSpoolStartedx.StartService()
                 System.Threading.Thread.Sleep(2000)
             End If
@@ -149,7 +147,6 @@ Public Class testPrinterForm
     End Function
     Public Function MakePrinterCB()
 
-        Dim sFullPrinterString As String = Nothing
         Dim aListPrinters As New ArrayList
         ' let's find all printers we can test or fix
 
@@ -160,7 +157,6 @@ Public Class testPrinterForm
         ' Items cannot be added while a DataSource is bound, so the binding is cleared first.
         PrinterCB.DataSource = Nothing
 
-        Dim strComp As String = "localhost"
         Dim objWmi As Object = GetObject("winmgmts://" & Environment.MachineName)
         Dim instances As Object = objWmi.InstancesOf("win32_Printer")
         Try
@@ -175,9 +171,7 @@ Public Class testPrinterForm
             Else
                 Dim item As Object
                 For Each item In instances
-                    Dim sActualPrinterName As String = item.Name
                     Dim sPatternPort As String = "\A(?:LPT|USB)"
-                    Dim sPortOfPrinter As String = item.PortName
                     Dim sAssumeItsAPrinter As Boolean
                     Dim regexMatchPort As New Regex(sPatternPort)
                     Dim res2 As System.Text.RegularExpressions.Match = regexMatchPort.Match(item.PortName)

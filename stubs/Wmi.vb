@@ -157,7 +157,6 @@ Public Class Win32Service
 
     Private ReadOnly wmi As WmiServices
     Public ReadOnly Property Name() As String = "Spooler"
-    Public ReadOnly Property DisplayName() As String = "Print Spooler"
     ''' <summary>The state when the query ran: a Disabled service is Stopped.</summary>
     Public ReadOnly Property State() As String
 
