@@ -36,24 +36,24 @@ Public Class testPrinterForm
         CleanProgress.Maximum = 100
         CleanStep.Text = "Stopping Print Spooler Service"
         Dim StrServComputer As String = "."
-        Dim strServNotStarted As Object
+        Dim servSpoolCheck As Object
         Dim collectionService As Object
         Dim serv As Object
         Dim servSpoolStarted As Object
         Dim servSpoolRecheck As Object
-        Dim cIMDataFile As Object
-        Dim imDataFile As Object
+        Dim collectionSpoolFiles As Object
+        Dim spoolFile As Object
         Dim flagSpoolerStarted As Boolean
         Dim servicex As Object
 
         ' Get our initial computer permissions on the computer.
-        Dim colservice As Object = GetObject("winmgmts:\\" & StrServComputer & "\root\cimv2")
+        Dim objWmi As Object = GetObject("winmgmts:\\" & StrServComputer & "\root\cimv2")
 
         ' Setting Value and then calling PerformStep adds the default Step of 10, so the bar shows
         ' 15 here, 20 at the next stage, and so on. At 100 it stays capped at 100.
         CleanProgress.Value = 5
         CleanProgress.PerformStep()
-        collectionService = colservice.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
+        collectionService = objWmi.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
         CleanProgress.Value = 10
         CleanProgress.PerformStep()
         ' Talk to it to stop the Print Spooler services
@@ -70,11 +70,11 @@ Public Class testPrinterForm
         System.Threading.Thread.Sleep(1000)
 
         '# next, delete the files in the spool folder
-        cIMDataFile = colservice.ExecQuery("ASSOCIATORS OF {Win32_Directory.Name='C:\Windows\system32\spool\printers'} Where ResultClass = CIM_DataFile")
+        collectionSpoolFiles = objWmi.ExecQuery("ASSOCIATORS OF {Win32_Directory.Name='C:\Windows\system32\spool\printers'} Where ResultClass = CIM_DataFile")
         CleanProgress.Value = 50
         CleanProgress.PerformStep()
-        For Each imDataFile In cIMDataFile
-            imDataFile.Delete()
+        For Each spoolFile In collectionSpoolFiles
+            spoolFile.Delete()
         Next
 
         System.Threading.Thread.Sleep(1000)
@@ -85,7 +85,7 @@ Public Class testPrinterForm
         CleanProgress.PerformStep()
         '*************************************
         '# finally, start the print queue spooler service
-        servSpoolStarted = colservice.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
+        servSpoolStarted = objWmi.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
         ' The flag also stays False when no Spooler service is returned, which shows the failure
         ' message.
         flagSpoolerStarted = False
@@ -96,9 +96,9 @@ Public Class testPrinterForm
             End If
         Next
         ' Query again, because objects from the earlier query keep the State they had when it ran.
-        strServNotStarted = colservice.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
+        servSpoolCheck = objWmi.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
 
-        For Each servicex In strServNotStarted
+        For Each servicex In servSpoolCheck
             If servicex.Name = "Spooler" Then
                 If servicex.State = "Running" Then
                     flagSpoolerStarted = True
@@ -108,7 +108,7 @@ Public Class testPrinterForm
                     CleanProgress.Value = 85
                     CleanProgress.PerformStep()
                     System.Threading.Thread.Sleep(2000)
-                    servSpoolRecheck = colservice.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
+                    servSpoolRecheck = objWmi.ExecQuery("Select * from Win32_Service where Name = 'Spooler'")
                     For Each servx In servSpoolRecheck
                         If servx.Name = "Spooler" Then
                             If servx.State = "Running" Then
@@ -174,8 +174,8 @@ Public Class testPrinterForm
                     Dim sPatternPort As String = "\A(?:LPT|USB)"
                     Dim sAssumeItsAPrinter As Boolean
                     Dim regexMatchPort As New Regex(sPatternPort)
-                    Dim res2 As System.Text.RegularExpressions.Match = regexMatchPort.Match(item.PortName)
-                    If res2.Success Then
+                    Dim portMatch As System.Text.RegularExpressions.Match = regexMatchPort.Match(item.PortName)
+                    If portMatch.Success Then
                         sAssumeItsAPrinter = True
                     Else
                         sAssumeItsAPrinter = True
@@ -295,15 +295,15 @@ Public Class testPrinterForm
         SendMessage(CleanProgress.Handle, 1033, 0, rgbColor)
     End Sub
 
-    Private Shared Sub ChangeProgBarColor(ByVal ProgressBar_Name As System.Windows.Forms.ProgressBar, ByVal ProgressBar_Color As ProgressBarColor)
-        SendMessage(ProgressBar_Name.Handle, &H410, ProgressBar_Color, 0)
+    Private Shared Sub ChangeProgBarColor(ByVal bar As System.Windows.Forms.ProgressBar, ByVal barColor As ProgressBarColor)
+        SendMessage(bar.Handle, &H410, barColor, 0)
     End Sub
     Private Sub appShortcutToDesktop()
         Dim sLinkFile As String = "Print Queue Cleaner"
-        Dim appPath As String
-        appPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.DesktopDirectory)
+        Dim desktopPath As String
+        desktopPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.DesktopDirectory)
         ' Writes "Print Queue Cleaner.url" on the desktop and replaces any file of that name.
-        Using writer As New StreamWriter(appPath & "\" & sLinkFile & ".url")
+        Using writer As New StreamWriter(desktopPath & "\" & sLinkFile & ".url")
             Dim app As String = System.Reflection.Assembly.GetExecutingAssembly.Location
             writer.WriteLine("[InternetShortcut]")
             writer.WriteLine("URL=file:///" & app)
