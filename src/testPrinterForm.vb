@@ -5,7 +5,7 @@ Imports System.Text.RegularExpressions
 Imports System.Windows.Forms.ProgressBar
 
 Public Class testPrinterForm
-    <DllImport("user32.dll", CharSet:=CharSet.Auto)> Private Shared Function aSendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    <DllImport("user32.dll", CharSet:=CharSet.Auto)> Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     End Function
     Private theComboBox As ComboBox
     ''' <summary>
